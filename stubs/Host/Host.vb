@@ -57,7 +57,7 @@ Public Module Host
     End Sub
 
     ''' <summary>Hands WM_DEVICECHANGE to the form's WndProc; call it on the form's own thread.</summary>
-    Public Sub SendDeviceChange(ByVal form As Form)
+    Private Sub SendDeviceChange(ByVal form As Form)
         Dim message As Message = Message.Create(form.Handle, WM_DEVICECHANGE, IntPtr.Zero, IntPtr.Zero)
         GetType(Control).GetMethod("WndProc", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(form, New Object() {message})
     End Sub

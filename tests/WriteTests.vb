@@ -1,0 +1,41 @@
+Public Class WriteTests
+    <Fact>
+    Public Sub WritesTheMarkedSlotsAndTheVolume()
+        Dim unit As Process = PlugInUnit()
+        Try
+            Using form As AisAlarm.Form1 = StartForm()
+                form.NormalRelayButton.PerformClick()
+                form.SerialCombo.SelectedIndex = 4
+                TypeInto(form.Controls.Find("MmsiNumber", True)(0), "211000000" & vbCr)
+                Send(form.Alarmvolumebar, &H100, Keys.Left)
+                form.UpdateButton.PerformClick()
+                Assert.Equal("211000000", form.holdMmsi(4))
+                Assert.Equal(&H4D, form.holdFlags(0))
+                Assert.DoesNotContain(True, form.changed)
+                Assert.False(form.UpdateButton.Enabled OrElse form.UndoButton.Enabled)
+            End Using
+            Using form As AisAlarm.Form1 = StartForm()
+                Assert.Equal("211000000", form.mmsi(4))
+                Assert.Equal(AisAlarm.Form1.FlagsEnum.DEFAULT_NEW, form.flags(4))
+                Assert.Equal(&H4D, form.flags(0))
+                Assert.Equal(11, form.volumeLevel)
+            End Using
+        Finally
+            Unplug(unit)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub ShowsTheErrorAndKeepsTheMarksWhenTheUnitIsGone()
+        Dim unit As Process = PlugInUnit()
+        Using form As AisAlarm.Form1 = StartForm()
+            form.NormalRelayButton.PerformClick()
+            Unplug(unit)
+            AnswerMessageBox("OK")
+            form.UpdateButton.PerformClick()
+            Assert.Equal("Alarm Box", Answered)
+            Assert.True(form.changed(0))
+            Assert.Equal(&H49, form.holdFlags(0))
+        End Using
+    End Sub
+End Class
