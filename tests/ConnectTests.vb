@@ -1,9 +1,8 @@
 Public Class ConnectTests
     <Fact>
     Public Sub FindsTheUnitAndReadsIt()
-        Dim unit As Process = PlugInUnit()
-        Try
-            Using form As AisAlarm.Form1 = StartForm()
+        WithUnit(
+            Sub(form)
                 Assert.Equal("Connected", form.ToolStripStatusLabel1.Text)
                 Assert.False(form.searchingPanel.Visible)
                 Assert.Equal("S No. " & UnitSerial, form.SerialNumberLabel.Text)
@@ -14,9 +13,6 @@ Public Class ConnectTests
                 Assert.Equal(32, form.SerialCombo.Items.Count)
                 Assert.Equal(12, form.volumeLevel)
                 Assert.Equal(12, form.Alarmvolumebar.Value)
-            End Using
-        Finally
-            Unplug(unit)
-        End Try
+            End Sub)
     End Sub
 End Class

@@ -1,9 +1,8 @@
 Public Class EntryTests
     <Fact>
     Public Sub EntersAnMmsiInAnEmptySlotAndClearsIt()
-        Dim unit As Process = PlugInUnit()
-        Try
-            Using form As AisAlarm.Form1 = StartForm()
+        WithUnit(
+            Sub(form)
                 Dim box As TextBox = CType(form.Controls.Find("MmsiNumber", True)(0), TextBox)
                 form.SerialCombo.SelectedIndex = 5
                 TypeInto(box, "12a345x" & vbCr)
@@ -21,9 +20,6 @@ Public Class EntryTests
                 Assert.Equal("<Empty Slot>", form.SerialCombo.Items(5))
                 Assert.False(form.changed(5))
                 Assert.False(form.UpdateButton.Enabled)
-            End Using
-        Finally
-            Unplug(unit)
-        End Try
+            End Sub)
     End Sub
 End Class

@@ -1,9 +1,8 @@
 Public Class OptionTests
     <Fact>
     Public Sub ToneAndOptionsChangeOnlyTheirBits()
-        Dim unit As Process = PlugInUnit()
-        Try
-            Using form As AisAlarm.Form1 = StartForm()
+        WithUnit(
+            Sub(form)
                 form.NormalAlarmCombo.SelectedIndex = 2
                 Assert.Equal(&H4A, form.flags(0))
                 Assert.True(form.changed(0))
@@ -22,9 +21,6 @@ Public Class OptionTests
                 Assert.Equal(&H49, form.flags(0))
                 Assert.False(form.changed(0))
                 Assert.False(form.UpdateButton.Enabled OrElse form.UndoButton.Enabled)
-            End Using
-        Finally
-            Unplug(unit)
-        End Try
+            End Sub)
     End Sub
 End Class

@@ -1,9 +1,8 @@
 Public Class QuitTests
     <Fact>
     Public Sub QuitAsksAboutUnsavedChanges()
-        Dim unit As Process = PlugInUnit()
-        Try
-            Using form As AisAlarm.Form1 = StartForm()
+        WithUnit(
+            Sub(form)
                 form.SerialCombo.SelectedIndex = 6
                 TypeInto(form.Controls.Find("MmsiNumber", True)(0), "232000000" & vbCr)
                 AnswerMessageBox("Cancel")
@@ -16,12 +15,9 @@ Public Class QuitTests
                 form.Button1.PerformClick()
                 Assert.Equal("Alarm Box", Answered)
                 Assert.False(form.Visible)
-            End Using
-            Using form As AisAlarm.Form1 = StartForm()
-                Assert.Equal("232000000", form.mmsi(6))
-            End Using
-        Finally
-            Unplug(unit)
-        End Try
+                Using again As AisAlarm.Form1 = StartForm()
+                    Assert.Equal("232000000", again.mmsi(6))
+                End Using
+            End Sub)
     End Sub
 End Class

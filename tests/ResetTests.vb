@@ -1,9 +1,8 @@
 Public Class ResetTests
     <Fact>
     Public Sub ResetAnsweredYesShowsTheFactoryDefaults()
-        Dim unit As Process = PlugInUnit()
-        Try
-            Using form As AisAlarm.Form1 = StartForm()
+        WithUnit(
+            Sub(form)
                 form.SerialCombo.SelectedIndex = 3
                 TypeInto(form.Controls.Find("MmsiNumber", True)(0), "244000000" & vbCr)
                 Send(form.Alarmvolumebar, &H100, Keys.Left)
@@ -18,9 +17,6 @@ Public Class ResetTests
                 Assert.True(form.changed(3) AndAlso form.changed(32))
                 Assert.False(form.changed(2))
                 Assert.Equal(1, form.SerialCombo.SelectedIndex)
-            End Using
-        Finally
-            Unplug(unit)
-        End Try
+            End Sub)
     End Sub
 End Class

@@ -57,6 +57,18 @@ Module TestSupport
         Return form
     End Function
 
+    ''' <summary>Runs the test on Form1 started against a fresh unit, then unplugs the unit.</summary>
+    Sub WithUnit(ByVal test As Action(Of AisAlarm.Form1))
+        Dim unit As Process = PlugInUnit()
+        Try
+            Using form As AisAlarm.Form1 = StartForm()
+                test(form)
+            End Using
+        Finally
+            Unplug(unit)
+        End Try
+    End Sub
+
     ''' <summary>The title of the last message box that AnswerMessageBox answered.</summary>
     Public Answered As String
 

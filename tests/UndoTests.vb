@@ -1,9 +1,8 @@
 Public Class UndoTests
     <Fact>
     Public Sub UndoAnsweredYesRestoresTheLastRead()
-        Dim unit As Process = PlugInUnit()
-        Try
-            Using form As AisAlarm.Form1 = StartForm()
+        WithUnit(
+            Sub(form)
                 form.NormalRelayButton.PerformClick()
                 form.SerialCombo.SelectedIndex = 3
                 TypeInto(form.Controls.Find("MmsiNumber", True)(0), "235000000" & vbCr)
@@ -16,9 +15,6 @@ Public Class UndoTests
                 Assert.Equal(12, form.Alarmvolumebar.Value)
                 Assert.DoesNotContain(True, form.changed)
                 Assert.False(form.UndoButton.Enabled)
-            End Using
-        Finally
-            Unplug(unit)
-        End Try
+            End Sub)
     End Sub
 End Class

@@ -1,9 +1,8 @@
 Public Class WriteTests
     <Fact>
     Public Sub WritesTheMarkedSlotsAndTheVolume()
-        Dim unit As Process = PlugInUnit()
-        Try
-            Using form As AisAlarm.Form1 = StartForm()
+        WithUnit(
+            Sub(form)
                 form.NormalRelayButton.PerformClick()
                 form.SerialCombo.SelectedIndex = 4
                 TypeInto(form.Controls.Find("MmsiNumber", True)(0), "211000000" & vbCr)
@@ -13,16 +12,13 @@ Public Class WriteTests
                 Assert.Equal(&H4D, form.holdFlags(0))
                 Assert.DoesNotContain(True, form.changed)
                 Assert.False(form.UpdateButton.Enabled OrElse form.UndoButton.Enabled)
-            End Using
-            Using form As AisAlarm.Form1 = StartForm()
-                Assert.Equal("211000000", form.mmsi(4))
-                Assert.Equal(AisAlarm.Form1.FlagsEnum.DEFAULT_NEW, form.flags(4))
-                Assert.Equal(&H4D, form.flags(0))
-                Assert.Equal(11, form.volumeLevel)
-            End Using
-        Finally
-            Unplug(unit)
-        End Try
+                Using again As AisAlarm.Form1 = StartForm()
+                    Assert.Equal("211000000", again.mmsi(4))
+                    Assert.Equal(AisAlarm.Form1.FlagsEnum.DEFAULT_NEW, again.flags(4))
+                    Assert.Equal(&H4D, again.flags(0))
+                    Assert.Equal(11, again.volumeLevel)
+                End Using
+            End Sub)
     End Sub
 
     <Fact>
