@@ -88,12 +88,12 @@ Public Class Form1
     Public changed(33) As Boolean
     Private Declare Function ShellExecute Lib "shell32.dll" _
        Alias "ShellExecuteA" _
-       (ByVal hwnd As Long, _
+       (ByVal hwnd As IntPtr, _
        ByVal lpOperation As String, _
        ByVal lpFile As String, _
        ByVal lpParameters As String, _
        ByVal lpDirectory As String, _
-       ByVal nShowCmd As Long) As Long
+       ByVal nShowCmd As Integer) As IntPtr
     Private AlarmBoxConnected As Boolean = False
 
     Private Declare Function CloseHandle Lib "kernel32" (ByVal hObject As Long) As Long
@@ -130,7 +130,7 @@ Public Class Form1
             End If
 
         Catch ex As Exception
-
+            AlarmBoxCom.Close()
         End Try
 
         Return connected
@@ -243,7 +243,7 @@ Public Class Form1
             End If
 
         Catch ex As Exception
-
+            AlarmBoxCom.Close()
         End Try
         Return ret
     End Function
@@ -284,7 +284,7 @@ Public Class Form1
             End If
 
         Catch ex As Exception
-
+            AlarmBoxCom.Close()
         End Try
         Return ret
     End Function
@@ -318,7 +318,7 @@ Public Class Form1
             End If
 
         Catch ex As Exception
-
+            AlarmBoxCom.Close()
         End Try
         Return ret
     End Function
@@ -354,7 +354,7 @@ Public Class Form1
         alarmBoxPort = My.Computer.Registry.GetValue("HKEY_CURRENT_USER\Software\WelraZo\Ais Alarm Box", "AlarmBoxPort", vbNullString)
         ' firstRun defaults to True when missing. It is cleared only if the installer started and
         ' exited without an exception. The installer path is relative to the working directory.
-        If My.Computer.Registry.GetValue("HKEY_CURRENT_USER\Software\WelraZo\Ais Alarm Box", "firstRun", True) Then
+        If If(My.Computer.Registry.GetValue("HKEY_CURRENT_USER\Software\WelraZo\Ais Alarm Box", "firstRun", True), True) Then
             Dim dirname As String
             Dim subname As String
             ' OS version 6.2 picks the Win8 folder, and every other version picks Win7.
@@ -515,7 +515,7 @@ Public Class Form1
         Try
             ' The combo index is the slot index, so the two group entries must stay first.
             For I As Integer = 2 To 31
-                If mmsi(I).ToUpper <> "FFFFFFFFF" Then
+                If mmsi(I) <> "" AndAlso mmsi(I).ToUpper <> "FFFFFFFFF" Then
                     SerialCombo.Items.Add(mmsi(I))
                 Else
                     SerialCombo.Items.Add("<Empty Slot>")
@@ -602,7 +602,7 @@ Public Class Form1
             ' Only the tone bits are replaced. Example: flags &H4C with Sweep Down (index 2)
             ' becomes &H4E.
             flags(slot) = (flags(slot) And Not &H3) Or NormalAlarmCombo.SelectedIndex
-            If flags(slot) > 0 Then NormalVisualButton.Text = "X"
+            If (flags(slot) And FlagsEnum.NORMAL_LIGHT) <> 0 Then NormalVisualButton.Text = "X"
             ' The value is compared with the last read or written copy, so toggling an option back
             ' clears the mark.
             changed(slot) = (flags(slot) <> holdFlags(slot))
@@ -708,11 +708,12 @@ Public Class Form1
         If Not loading Then
             Dim slot As Integer = SerialCombo.SelectedIndex
             Dim newMmsi As String = MmsiNumber.Text
+            Dim wasEmpty As Boolean = (mmsi(slot) = "FFFFFFFFF")
 
 
             ' Short entries are left-padded to 9 characters, for example "12345" becomes
             ' "000012345". X stands for a wildcard digit.
-            If Regex.IsMatch(newMmsi, "^[Xx0-9]+$") Or newMmsi.Length > 9 Then
+            If Regex.IsMatch(newMmsi, "^[Xx0-9]+$") And newMmsi.Length <= 9 Then
                 While newMmsi.Length < 9
                     newMmsi = "0" + newMmsi
                 End While
@@ -725,7 +726,7 @@ Public Class Form1
                     loading = False
                     ' A slot that was empty at the last read or write gets the NEW defaults when a
                     ' number is first entered.
-                    If holdMmsi(slot) = "FFFFFFFFF" Then
+                    If holdMmsi(slot) = "FFFFFFFFF" And wasEmpty Then
                         Me.flags(slot) = FlagsEnum.DEFAULT_NEW
                         updateEntries()
                     End If
@@ -803,8 +804,10 @@ Public Class Form1
             mmsi(0) = "970XXXXXX"
             flags(1) = FlagsEnum.DEFAULT_MOB
             mmsi(1) = "972XXXXXX"
-            ' For slots 2 to 31, a slot is marked changed only if the defaults differ from the
-            ' last read or written copy.
+            ' A slot is marked changed only if the defaults differ from the last read or written
+            ' copy.
+            If flags(0) <> holdFlags(0) Or mmsi(0) <> holdMmsi(0) Then changed(0) = True
+            If flags(1) <> holdFlags(1) Or mmsi(1) <> holdMmsi(1) Then changed(1) = True
             For I As Integer = 2 To 31
                 flags(I) = 0
                 mmsi(I) = "FFFFFFFFF"

@@ -10,7 +10,7 @@
 extern char **environ;
 
 long ShellExecuteA(long hwnd, const char *operation, const char *file, const char *parameters,
-                   const char *directory, long show_command)
+                   const char *directory, int show_command)
 {
     pid_t pid;
     char *argv[] = { "xdg-open", (char *)file, NULL };

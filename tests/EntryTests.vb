@@ -13,6 +13,11 @@ Public Class EntryTests
                 Assert.True(form.changed(5))
                 Assert.True(form.UpdateButton.Enabled)
 
+                ' Options set after the number stay when the number is committed again.
+                form.NormalRelayButton.PerformClick()
+                TypeInto(box, vbCr)
+                Assert.Equal(AisAlarm.Form1.FlagsEnum.DEFAULT_NEW Or AisAlarm.Form1.FlagsEnum.NORMAL_RELAY, form.flags(5))
+
                 box.Clear()
                 TypeInto(box, vbCr)
                 Assert.Equal("FFFFFFFFF", form.mmsi(5))

@@ -3,6 +3,7 @@ Public Class ResetTests
     Public Sub ResetAnsweredYesShowsTheFactoryDefaults()
         WithUnit(
             Sub(form)
+                form.NormalRelayButton.PerformClick()
                 form.SerialCombo.SelectedIndex = 3
                 TypeInto(form.Controls.Find("MmsiNumber", True)(0), "244000000" & vbCr)
                 Send(form.Alarmvolumebar, &H100, Keys.Left)
@@ -14,8 +15,8 @@ Public Class ResetTests
                 Assert.Equal(New Byte() {&H49, &H6E, 0, 0}, form.flags.Take(4))
                 Assert.Equal("<Empty Slot>", form.SerialCombo.Items(3))
                 Assert.Equal(12, form.Alarmvolumebar.Value)
-                Assert.True(form.changed(3) AndAlso form.changed(32))
-                Assert.False(form.changed(2))
+                Assert.True(form.changed(0) AndAlso form.changed(3) AndAlso form.changed(32))
+                Assert.False(form.changed(1) OrElse form.changed(2))
                 Assert.Equal(1, form.SerialCombo.SelectedIndex)
             End Sub)
     End Sub

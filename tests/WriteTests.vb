@@ -34,4 +34,33 @@ Public Class WriteTests
             Assert.Equal(&H49, form.holdFlags(0))
         End Using
     End Sub
+
+    <Fact>
+    Public Sub FindsTheUnitAgainAfterItWentDuringAWrite()
+        Dim unit As Process = PlugInUnit()
+        Try
+            Using form As AisAlarm.Form1 = StartForm()
+                form.NormalRelayButton.PerformClick()
+                ' Unplugs the unit as soon as the write has opened the port.
+                Dim unplugging As New Threading.Thread(
+                    Sub()
+                        Do Until form.AlarmBoxCom.IsOpen
+                            Threading.Thread.Sleep(1)
+                        Loop
+                        Unplug(unit)
+                    End Sub)
+                unplugging.Start()
+                AnswerMessageBox("OK")
+                form.UpdateButton.PerformClick()
+                unplugging.Join()
+                Assert.Equal("Alarm Box", Answered)
+
+                Send(form, &H219, 0)
+                unit = PlugInUnit()
+                Assert.True(WaitFor(Function() form.mainPanel.Visible AndAlso form.ToolStripStatusLabel1.Text = "Connected", 10000))
+            End Using
+        Finally
+            Unplug(unit)
+        End Try
+    End Sub
 End Class
