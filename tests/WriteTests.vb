@@ -32,6 +32,12 @@ Public Class WriteTests
             Assert.Equal("Alarm Box", Answered)
             Assert.True(form.changed(0))
             Assert.Equal(&H49, form.holdFlags(0))
+
+            ' Quit, answered Yes, keeps the window and its changes when the write fails.
+            AnswerMessageBox("Yes")
+            AnswerMessageBox("OK")
+            form.Button1.PerformClick()
+            Assert.True(form.Visible)
         End Using
     End Sub
 
