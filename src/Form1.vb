@@ -59,7 +59,7 @@ Public Class Form1
     Public WSnoMsg As String = "&05:"
     Public FlashDMsg As String = "&10:"
     Public readMmsiId As String = "&80:"
-    Public setMmmsiId As String = "&81:"
+    Public setMmsiId As String = "&81:"
 
     Public alarmBoxPort As String
 
@@ -225,7 +225,7 @@ Public Class Form1
                 RxBuffer = ""
                 ' Example: slot 2, MMSI "235000000", flags 9 sends "&81:0223500000009". Success
                 ' requires the index echo and "00" in the last two reply characters.
-                AlarmBoxCom.Write(setMmmsiId + index.ToString("X2") + mmsi(index) + flags(index).ToString("X2") + vbCrLf)
+                AlarmBoxCom.Write(setMmsiId + index.ToString("X2") + mmsi(index) + flags(index).ToString("X2") + vbCrLf)
                 While (I < 60 And RxBuffer.Length < 19)
                     Thread.Sleep(5)
                     Application.DoEvents()
