@@ -641,7 +641,7 @@ Public Class Form1
         End If
     End Sub
 
-    Private Sub TestAlarmButtonClicked(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TestAudioButton.Click
+    Private Sub TestAudioButtonClicked(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TestAudioButton.Click
         If Not loading Then
             Dim slot As Integer = SerialCombo.SelectedIndex
             If (flags(slot) And FlagsEnum.TEST_TONE) <> 0 Then
