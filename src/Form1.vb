@@ -749,7 +749,7 @@ Public Class Form1
     Private Sub MmsiNumberKeyPress(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles MmsiNumber.KeyPress
         Dim keycode As Char = e.KeyChar
         e.Handled = False
-        If keycode = Chr(13) Then
+        If keycode = ControlChars.Cr Then
             e.KeyChar = Nothing
             numberLeave()
             Exit Sub
