@@ -401,13 +401,8 @@ Public Class Form1
 
     Private Sub welraZoLogoClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PictureBox2.Click, PictureBox1.Click
 
-        Dim w As Long, x As String, y As String, z As String
         Const SW_SHOWNORMAL = 1
-        x = "open"
-        y = "http://www.marine-safety.example"
-        z = 0
-        w = 0
-        ShellExecute(w, x, y, z, w, SW_SHOWNORMAL)
+        ShellExecute(IntPtr.Zero, "open", "http://www.marine-safety.example", "0", "0", SW_SHOWNORMAL)
     End Sub
 
     Private Sub startTimerTick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles startTimer.Tick
