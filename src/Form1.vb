@@ -904,10 +904,8 @@ Public Class Form1
             End If
         Next
         If changeMade Then
-            ' AbortRetryIgnore (2) plus OkCancel (1) adds up to style 3, the Yes/No/Cancel set, so
-            ' the Yes and No checks below can match. After Yes the form stays open while a change
-            ' could not be written.
-            Dim myRes As MsgBoxResult = MsgBox("You have made change that have not been written to the Alarm Box. Do you want to write them now?" + vbCrLf + vbCrLf + "Clicking No will discard your changes.", MsgBoxStyle.Question + MsgBoxStyle.AbortRetryIgnore + MsgBoxStyle.OkCancel, "Alarm Box")
+            ' After Yes the form stays open while a change could not be written.
+            Dim myRes As MsgBoxResult = MsgBox("You have made change that have not been written to the Alarm Box. Do you want to write them now?" + vbCrLf + vbCrLf + "Clicking No will discard your changes.", MsgBoxStyle.Question + MsgBoxStyle.YesNoCancel, "Alarm Box")
             If myRes = MsgBoxResult.Yes Then
                 processUpdate()
                 e.Cancel = changed.Contains(True)
